@@ -29,9 +29,10 @@ Module Program
         For Each featureClass In connection.FeatureClasses.Where(Function(fc) Not fc.TableDoesNotExist)
             Dim feature = featureClass.CreateFeature()
             featureClass.InsertFeature(feature)
-            Print("inserted", featureClass, feature.Attributes("ID").Value)
-            featureClass.UpdateFeature(featureClass.GetFeature(feature.Attributes("ID").Value))
-            Print("updated", featureClass, feature.Attributes("ID").Value)
+            Dim id As Long = feature.Attributes("ID").Value
+            Print("inserted", featureClass, id)
+            featureClass.UpdateFeature(featureClass.GetFeature(id))
+            Print("updated", featureClass, id)
         Next
         Return 0
     End Function

@@ -17,6 +17,11 @@ Friend Module Host
     ''' </summary>
     Friend HelpShown As Boolean
 
+    ''' <summary>
+    ''' The update options dialog that was last answered.
+    ''' </summary>
+    Friend Answered As Form
+
     Friend Function NewDocument(Optional ByVal rootDirectory As String = Nothing) As TBConnection
         Dim connection As New TBConnection(Path.GetTempFileName())
         Autodesk.Map.IM.Forms.Application.Active = New Autodesk.Map.IM.Forms.Application(connection, If(rootDirectory, AppDomain.CurrentDomain.BaseDirectory))
@@ -40,6 +45,7 @@ Friend Module Host
                 Dim dialog = System.Windows.Forms.Application.OpenForms.OfType(Of DAL.UpdateSettingsForm)().FirstOrDefault()
                 If dialog Is Nothing Then Return
                 timer.Dispose()
+                Answered = dialog
                 HelpShown = dialog.Controls.Find("btnHelp", True)(0).Visible
                 For Each name In uncheck
                     CType(dialog.Controls.Find(name, True)(0), CheckBox).Checked = False

@@ -11,6 +11,7 @@ Public Class UpdateDialogTests
         Dim connection = UpdatedDocument()
 
         Assert.False(HelpShown)
+        Assert.True(Answered.IsDisposed)
         Assert.Equal({101L, 102L, 103L}, connection.Query("SELECT ID FROM TB_GN_DIALOG ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(row) CLng(row(0))))
         Assert.All(modelTables, Sub(table) Assert.Equal(2, RowCount(connection, table)))
     End Sub
@@ -38,6 +39,7 @@ Public Class UpdateDialogTests
         Assert.Throws(Of StructureUpdateException)(Function() New CK_GA_DEDataModelPlugin().UpdateDocument(connection))
 
         Assert.True(HelpShown)
+        Assert.True(Answered.IsDisposed)
         Assert.Equal(0, RowCount(connection, "TB_GN_DIALOG"))
         Assert.All(modelTables, Sub(table) Assert.Equal(0, RowCount(connection, table)))
     End Sub

@@ -20,28 +20,29 @@ Public MustInherit Class CustomizableStructureUpdateVersion
     End Sub
 
     Public Overrides Sub UpdateStructure(ByVal status As IStatusDisplay)
-        Dim dlg As UpdateSettingsForm = New UpdateSettingsForm(HelpFilePath)
-        ' Any result other than OK, including Abort or closing the window, throws, so no import
-        ' and no additional task runs.
-        If dlg.ShowDialog() <> DialogResult.OK Then
-            Throw New StructureUpdateException("Aktualisierung wurde durch den Benutzer abgebrochen.")
-        End If
+        Using dlg As UpdateSettingsForm = New UpdateSettingsForm(HelpFilePath)
+            ' Any result other than OK, including Abort or closing the window, throws, so no import
+            ' and no additional task runs.
+            If dlg.ShowDialog() <> DialogResult.OK Then
+                Throw New StructureUpdateException("Aktualisierung wurde durch den Benutzer abgebrochen.")
+            End If
 
-        ' Import der Formulardefinitionen
-        If dlg.cbImportDialogDefinitions.Checked Then
-            ImportDialogDefinitions()
-        End If
-        ' Import der Objektsuchen
-        If dlg.cbImportFeatureSearches.Checked Then
-            ImportFeatureSearches()
-        End If
-        ' Import der Vorlagenfeatures (Querschnitte und Stationsinnenleben)
-        If dlg.cbImportTemplateFeatures.Checked Then
-        End If
-        ' Import der Modelle
-        If dlg.cbImportModelFeatures.Checked Then
-            ImportModelFeatures()
-        End If
+            ' Import der Formulardefinitionen
+            If dlg.cbImportDialogDefinitions.Checked Then
+                ImportDialogDefinitions()
+            End If
+            ' Import der Objektsuchen
+            If dlg.cbImportFeatureSearches.Checked Then
+                ImportFeatureSearches()
+            End If
+            ' Import der Vorlagenfeatures (Querschnitte und Stationsinnenleben)
+            If dlg.cbImportTemplateFeatures.Checked Then
+            End If
+            ' Import der Modelle
+            If dlg.cbImportModelFeatures.Checked Then
+                ImportModelFeatures()
+            End If
+        End Using
 
         ' Runs whether or not any box was checked.
         Me.PerformAdditionalTasks()

@@ -1,5 +1,3 @@
-Imports System.Windows.Forms.Form
-
 Namespace DAL
 Public Class UpdateSettingsForm
     Private ReadOnly _helpFilePath As String
